@@ -280,7 +280,7 @@ Public Class frmMain
 
     ' connectionString
     Private Function GetConnectionString() As String
-        Return "Server=vaccine-db.example;Database=MileNoDB;user=YOUR_DB_USER;password=YOUR_DB_PASSWORD"
+        Return ConfigurationManager.ConnectionStrings("MileNoDB").ConnectionString
     End Function
 
     ' tap control 변경시 오른쪽tab도 변경
@@ -425,7 +425,7 @@ Public Class frmMain
         ' Column 0 is the hidden useNum. The cell indexes here follow the SELECT column order in
         ' ViewTable, so both must change together.
         lblHidden.Text = dgvOut.SelectedRows(0).Cells(0).Value
-        dtpUse.Text = dgvOut.SelectedRows(0).Cells(1).Value
+        dtpUse.Value = dgvOut.SelectedRows(0).Cells(1).Value
         txtOutName.Text = dgvOut.SelectedRows(0).Cells(2).Value
         txtOutPersonNum.Text = dgvOut.SelectedRows(0).Cells(3).Value
         cbOutVacType.Text = dgvOut.SelectedRows(0).Cells(4).Value
