@@ -193,9 +193,8 @@ Public Class frmMain
                     cbOutVacName.Items.Add(vacReader(0))
                 End While
                 ' 콤보박스 중복제거
-                Dim item = cbOutVacName.Items.Count - 1
                 ' With zero or one item the bound is -1 or 0, so the loop does not run.
-                For i = item To 1 Step -1
+                For i = cbOutVacName.Items.Count - 1 To 1 Step -1
                     ' Only neighbouring entries are compared, so duplicates are removed only when
                     ' the reader returns them next to each other. For example, A, A, B, A becomes
                     ' A, B, A. Walking from the end keeps RemoveAt from shifting items that have
